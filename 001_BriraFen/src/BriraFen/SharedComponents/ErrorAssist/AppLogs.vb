@@ -182,6 +182,64 @@ Public Class AppLogs
         End Try
     End Sub
     ''' <summary>
+    ''' Records one error as an Error element of the error log, carrying the pharmacy details kept
+    ''' here, the application's path, name and versions, the arguments, and the user's Comments.
+    ''' blnSaveLog: the error is added to the error log file.
+    ''' blnHideUI: no dialog is shown, neither the comment dialog nor the print offer.
+    ''' blnAskUser: the comment dialog opens; Send lets the error be sent, Dont Send keeps it only in
+    ''' the log.
+    ''' blnSend: the error goes to the error service, and on failure the user is offered a print-out.
+    ''' </summary>
+    Public Sub LogError(ByVal Description As String, ByVal Number As String, ByVal Source As String, _
+                        ByVal LineNumber As Integer, ByVal Procedure As String, ByVal Data As String, _
+                        ByVal blnSaveLog As Boolean, ByVal blnHideUI As Boolean, ByVal blnAskUser As Boolean, ByVal blnSend As Boolean)
+        Dim xmlRoot As XmlNode
+        Dim xmlError As XmlNode
+        Dim xmlAttrib As XmlAttribute
+
+        Try
+            m_blnHideUI = blnHideUI
+            m_strErrorMessage = Description
+
+            Dim strNames() As String = {"Date", "PharmacyName", "Phone", "Email", "LicenseNumber", "DataTarget", "Path", "Application", "Version", _
+                                        "DBVersion", "Source", "Description", "Number", "Procedure", "LineNumber", "Data", "Comments"}
+            Dim strValues() As String = {CStr(Now()), m_strCompanyName, m_strPhone, m_strEmail, m_strLicenseNumber, m_strDataTarget, m_strAppPath, m_strAppProductName, m_strAppVersion, _
+                                         m_strDBVersion, Source, Description, Number, Procedure, CStr(LineNumber), Data, ""}
+
+            xmlError = xmlErrorLog.CreateNode(Xml.XmlNodeType.Element, "", "Error", "")
+            For intCount As Integer = 0 To strNames.GetUpperBound(0)
+                xmlAttrib = xmlErrorLog.CreateAttribute(strNames(intCount))
+                xmlAttrib.Value = strValues(intCount)
+                xmlError.Attributes.Append(xmlAttrib)
+            Next
+
+            ' The dialog writes the user's comments into the node before it is saved or sent.
+            If blnAskUser And Not blnHideUI Then
+                Me.frmInput = New frmInput
+                Me.frmInput.ErrorMessage(Description) = xmlError
+                Me.frmInput.ShowDialog()
+                blnSend = blnSend And Me.frmInput.Send
+                Me.frmInput.Dispose()
+                Me.frmInput = Nothing
+            End If
+
+            If blnSaveLog Then
+                xmlRoot = xmlErrorLog.SelectSingleNode("/ErrorLogs")
+                xmlRoot.AppendChild(xmlError)
+                xmlErrorLog.Save(m_strErrorFile)
+            End If
+
+            If blnSend Then
+                ErrorSend(xmlError)
+            End If
+
+        Catch Ex As Exception
+            strMessage = "Error Assist has encountered an error, Please call Example Vendor" + Microsoft.VisualBasic.ControlChars.NewLine + "at (555)010-0199 and inform us of this error." + Microsoft.VisualBasic.ControlChars.NewLine + "Description: " + Err.Description + Microsoft.VisualBasic.ControlChars.NewLine + _
+                  "Procedure: AppLogs:LogError" & "Line Number: " & Erl()
+            MsgBox(strMessage, , "Error Assist Problem")
+        End Try
+    End Sub
+    ''' <summary>
     ''' Only an exception from the web service call leads to the print offer. A False result shows
     ''' nothing, and when m_blnHideUI is True a failure is silent as well.
     ''' </summary>

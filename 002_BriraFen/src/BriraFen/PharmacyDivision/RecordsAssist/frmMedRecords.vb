@@ -290,6 +290,11 @@ ERROR_HANDLER:
     Public Sub mnuUpgrade_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuUpgrade.Popup
         mnuUpgrade_Click(eventSender, eventArgs)
     End Sub
+
+    Public Sub mnuUpgrade_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        ' The licence is the only upgrade path: it is checked with the service again.
+        checkUnlock()
+    End Sub
 #End Region
 
 #Region "Private Functions"
@@ -563,9 +568,9 @@ ERROR_HANDLER:
                 Exit Sub
             End If
 
-            ' Image.FromFile keeps the file locked until the Dispose below. Until then
-            ' scantemp.tif cannot be overwritten and the file cannot be deleted from the list.
-            Dim imagSaveTiffImage As Image = Image.FromFile(strFilePath)
+            ' Read through File so the path works wherever the file system does (Image.FromFile
+            ' hands the path to GDI+ as it is); the file itself is not kept open.
+            Dim imagSaveTiffImage As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(strFilePath)))
 
             'Step through pages, move to collection
             Dim timGuid As Guid
@@ -590,8 +595,9 @@ ERROR_HANDLER:
                 'next frame in the tiff.
                 imagSaveTiffImage.SelectActiveFrame(timFrameDimension, intFrameCurrent)
 
-                'Add a copy of the active frame to the collection
-                colImages.Add(imagSaveTiffImage.Clone, "Frame" & intFrameCurrent)
+                'Add a copy of the active frame to the collection (Clone copies the whole
+                'image, which GDI+ under Mono shows at its first frame)
+                colImages.Add(New Bitmap(imagSaveTiffImage), "Frame" & intFrameCurrent)
 
             Next
 
@@ -1095,9 +1101,9 @@ nextStep:
                 ' Substring test on the lowercased full path, so "Page1.TIF" and "page.tiff" both
                 ' pass.
                 If strFolder(lngCount).ToLower.IndexOf("tif") > 0 Then
-                    ' The item text is the name after the last backslash, "page1.tif" for
-                    ' "C:\Scans\page1.tif", and the full path goes in SubItems(1).
-                    Dim fileItem As ListViewItem = lstFolders.Items.Add(strFolder(lngCount).Substring(strFolder(lngCount).LastIndexOf("\") + 1))
+                    ' The item text is the file name, "page1.tif" for "C:\Scans\page1.tif", and the
+                    ' full path goes in SubItems(1).
+                    Dim fileItem As ListViewItem = lstFolders.Items.Add(Path.GetFileName(strFolder(lngCount)))
                     fileItem.SubItems.Add(strFolder(lngCount))
                 End If
             Next

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On 
-Namespace RecordsAssist
+Namespace BriraFen.PharmacyDivision.RecordsAssist
 Friend Class frmAbout
 	Public Sub New()
 		MyBase.New()

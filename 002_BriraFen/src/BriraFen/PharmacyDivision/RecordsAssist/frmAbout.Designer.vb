@@ -1,4 +1,4 @@
-Namespace RecordsAssist
+Namespace BriraFen.PharmacyDivision.RecordsAssist
 Partial Class frmAbout
 	Inherits System.Windows.Forms.Form
 	'Form overrides dispose to clean up the component list.

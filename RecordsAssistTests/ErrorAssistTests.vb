@@ -1,0 +1,69 @@
+Imports BriraFen.SharedComponents.ErrorAssist
+
+Public Class ErrorAssistTests
+    Inherits RecordsAssistTest
+
+    <Fact>
+    Public Sub LogErrorWithoutUiWritesOneErrorToTheLog()
+        Dim logs As New AppLogs(Folder, "Records Assist", "Corner Pharmacy", "rx@example.test", "555-0100", "42", "1.0", "0", "", False)
+
+        logs.LogError("Object reference not set", "91", "RecordsAssist", 12, "frmMedRecords:FindPatient", "", True, True, False, False)
+
+        Dim log As New XmlDocument
+        log.Load(Path.Combine(Folder, "Records_Assist_ErrorLog.xml"))
+        Dim errors As XmlNodeList = log.SelectNodes("/ErrorLogs/Error")
+        Assert.Equal(1, errors.Count)
+        Assert.Equal("Object reference not set", errors(0).Attributes("Description").Value)
+        Assert.Equal("91", errors(0).Attributes("Number").Value)
+        Assert.Equal("frmMedRecords:FindPatient", errors(0).Attributes("Procedure").Value)
+        Assert.Equal("12", errors(0).Attributes("LineNumber").Value)
+        Assert.Equal("Corner Pharmacy", errors(0).Attributes("PharmacyName").Value)
+    End Sub
+
+    <Fact>
+    Public Sub DontSendKeepsTheCommentInTheLogOnly()
+        Dim logs As New AppLogs(Folder, "RecordsAssist", "Corner Pharmacy", "", "", "", "1.0", "0", "", False)
+
+        Answering(Function(form, text)
+                      If TypeOf form Is frmInput Then DirectCast(form, frmInput).txtComment.Text = "after a scan"
+                      Return "Dont Send"
+                  End Function,
+                  Sub() logs.LogError("Disk full", "61", "RecordsAssist", 0, "frmMedRecords:PostRecord", "", True, False, True, True))
+
+        Dim log As New XmlDocument
+        log.Load(Path.Combine(Folder, "RecordsAssist_ErrorLog.xml"))
+        Assert.Equal("after a scan", log.SelectSingleNode("/ErrorLogs/Error").Attributes("Comments").Value)
+        Assert.Single(Seen)
+    End Sub
+
+    <Fact>
+    Public Sub ApplicationLogWritesStartEntryAndEachWriteLog()
+        Dim logs As New AppLogs(Folder, "RecordsAssist", "", "", "", "", "1.0", "0", "", True)
+
+        logs.WriteLog("Scan", "2 pages")
+
+        Dim log As New XmlDocument
+        log.Load(Path.Combine(Folder, "RecordsAssist_Log.xml"))
+        Dim events As XmlNodeList = log.SelectNodes("/AppLogs/Event")
+        Assert.Equal("Start Application", events(0).Attributes("EventType").Value)
+        Assert.Equal("Scan", events(1).Attributes("EventType").Value)
+        Assert.Equal("2 pages", events(1).Attributes("Data").Value)
+    End Sub
+
+    <Fact>
+    Public Sub PrintReportCarriesTheErrorFields()
+        Dim logs As New AppLogs(Folder, "RecordsAssist", "", "", "", "", "1.0", "0", "", False)
+        logs.LogError("Disk full", "61", "RecordsAssist", 7, "frmMedRecords:PostRecord", "ID000000001.tif", True, True, False, False)
+        Dim log As New XmlDocument
+        log.Load(Path.Combine(Folder, "RecordsAssist_ErrorLog.xml"))
+
+        Using report As New frmPrint
+            report.ErrorMessage = log.SelectSingleNode("/ErrorLogs/Error")
+            report.Show()
+            Assert.Contains("Description: Disk full", report.txtPreview.Text)
+            Assert.Contains("Procedure: frmMedRecords:PostRecord", report.txtPreview.Text)
+            Assert.Contains("LineNumber: 7", report.txtPreview.Text)
+            Assert.Contains("Data: ID000000001.tif", report.txtPreview.Text)
+        End Using
+    End Sub
+End Class
