@@ -37,6 +37,17 @@ Public Class ErrorAssistTests
     End Sub
 
     <Fact>
+    Public Sub SendThatCannotReachTheErrorServiceOffersThePrintOut()
+        Dim logs As New AppLogs(Folder, "RecordsAssist", "", "", "", "", "1.0", "0", "", False)
+
+        Answering(Function(form, text) If(TypeOf form Is frmInput, "Send Error", "No"),
+                  Sub() logs.LogError("Disk full", "61", "RecordsAssist", 0, "frmMedRecords:PostRecord", "", True, False, True, True))
+
+        Assert.Equal(2, Seen.Count)
+        Assert.StartsWith("This computer does not support sending messages through WebServices.", Seen(1))
+    End Sub
+
+    <Fact>
     Public Sub ApplicationLogWritesStartEntryAndEachWriteLog()
         Dim logs As New AppLogs(Folder, "RecordsAssist", "", "", "", "", "1.0", "0", "", True)
 

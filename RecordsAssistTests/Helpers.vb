@@ -60,6 +60,31 @@ Public MustInherit Class RecordsAssistTest
         Return file
     End Function
 
+    ''' <summary>Writes a multi-page TIFF of the given number of pages, page n being 10 * n wide.</summary>
+    Protected Function MakeDocument(ByVal name As String, ByVal pageCount As Integer) As String
+        Dim feed As String = Path.Combine(Folder, "pages-" & name)
+        Directory.CreateDirectory(feed)
+        Dim scanner As New PegasusImaging.WinForms.TwainPro3.PICTwainPro
+        AddHandler scanner.PostScandotNet, Sub(classPtr, objID, cancel)
+                                               scanner.SaveMultiPage = objID > 0
+                                               scanner.SaveFile(Path.Combine(Folder, name))
+                                           End Sub
+        For page As Integer = 1 To pageCount
+            File.Move(MakePage("page" & page & ".tif", 10 * page, Color.FromArgb(40 * page, 0, 0)), Path.Combine(feed, "page" & page & ".tif"))
+        Next
+        Environment.SetEnvironmentVariable(PegasusImaging.WinForms.TwainPro3.PICTwainPro.FolderVariable, feed)
+        scanner.StartSession()
+        Environment.SetEnvironmentVariable(PegasusImaging.WinForms.TwainPro3.PICTwainPro.FolderVariable, Nothing)
+        Return Path.Combine(Folder, name)
+    End Function
+
+    ''' <summary>Double-clicks the first thumbnail count times, as the user moves pages to the post list.</summary>
+    Friend Shared Sub MovePagesToPostList(ByVal viewer As tiffViewer, ByVal count As Integer)
+        For i As Integer = 1 To count
+            CallPrivate(viewer, "thumb_DoubleClick", viewer.pnlThumbnails.Controls(0), EventArgs.Empty)
+        Next
+    End Sub
+
     ''' <summary>
     ''' Runs action while every modal dialog that opens is answered: each message box's text goes
     ''' to Seen and the button named by answer (its text) is clicked; other forms go to answer too.

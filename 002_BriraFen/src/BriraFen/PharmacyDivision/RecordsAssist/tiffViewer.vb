@@ -1,3 +1,5 @@
+Imports BitMiracle.LibTiff.Classic
+
 Namespace BriraFen.PharmacyDivision.RecordsAssist
 Partial Public Class tiffViewer
 
@@ -40,63 +42,11 @@ Partial Public Class tiffViewer
 
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-            'Save images and add frames here.
-            '-------------------------------------------------------------------------------------------------------
-            Dim encoderParams As New System.Drawing.Imaging.EncoderParameters(1)
-            Dim encoderParamsMulti As New System.Drawing.Imaging.EncoderParameters(2)
-            Dim encoderParamsAdd As New System.Drawing.Imaging.EncoderParameters(1)
-            Dim encoderParamsFlush As New System.Drawing.Imaging.EncoderParameters(1)
-
-            Dim encoder As System.Drawing.Imaging.Encoder
-            encoder = New System.Drawing.Imaging.Encoder(System.Drawing.Imaging.Encoder.Compression.Guid) ' set encoding type.
-
-            Dim encoder2 As System.Drawing.Imaging.Encoder
-            encoder2 = New System.Drawing.Imaging.Encoder(System.Drawing.Imaging.Encoder.SaveFlag.Guid)   ' set flag type.
-
-
-            ' initialize list of encoder parameters with one parameter.
-            encoderParams.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder, 4)
-
-            ' initialize list of encoder parameters with two parameters.
-            encoderParamsMulti.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder, 4)
-            encoderParamsMulti.Param(1) = New System.Drawing.Imaging.EncoderParameter(encoder2, System.Drawing.Imaging.EncoderValue.MultiFrame)
-
-            ' initialize encoder parameters for a subsequent call to SaveAdd.
-            encoderParamsAdd.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder2, System.Drawing.Imaging.EncoderValue.FrameDimensionPage)
-
-            ' initialize encoder parameters for the flush process.
-            encoderParamsFlush.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder2, System.Drawing.Imaging.EncoderValue.Flush)
-
             Try
-                'Save the first image structure.
-                objImage = colImages(1).clone
-                For intCount As Integer = 1 To colImages.Count
-                    Select Case intCount
-                        Case 1
-                            If colImages.Count > 1 Then
-                                'Save the first image frame.
-                                objImage.Save(fileName, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Tiff), encoderParamsMulti)
-                            Else
-                                'If there's only one frame, just save the first image frame and don't set frames.
-                                objImage.Save(fileName, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Tiff), encoderParams)
-                            End If
-                        Case Else
-                            'Add frames to the image structure.
-                            'If you're saving a multi-frame image then you must call both Save and SaveAdd in some order. 
-                            'Otherwise, .NET will throw an exception of type ArgumentException (Parameter is not valid.). 
-                            'Note too, as stated in the first point, that the first call to Save or SaveAdd must have its EncoderParameters set to EncoderValue.MultiFrame.
-                            'The call to Save, instead of SaveAdd, must have the Compression encoder parameter.
-                            'Each SaveAdd must have an Encoder parameter of EncoderValue.FrameDimensionPage.
-                            objImage.SaveAdd(colImages(intCount).clone, encoderParamsAdd)
-                    End Select
-                Next
-                If colImages.Count > 1 Then
-                    'Flush resources.
-                    'To close the file where the multiple frames are saved, you call the Flush method of the Image class. 
-                    'You must pass to the Flush method an EncoderParameters object whose Param property contains an EncoderParameter
-                    'object for which the Encoder property is SaveFlag.Flush. 
-                    objImage.SaveAdd(encoderParamsFlush)
-                End If
+                'Save every image as a page of one TIFF file.
+                Using objFile As New System.IO.FileStream(fileName, System.IO.FileMode.Create)
+                    SaveTiffPages(colImages, objFile)
+                End Using
 
                 Return True
             Catch ex As Exception
@@ -121,29 +71,14 @@ Partial Public Class tiffViewer
         'Set up encoder parameters.
         '-------------------------------------------------------------------------------------------------------
         Dim encoderParams As New System.Drawing.Imaging.EncoderParameters(1)
-        Dim encoderParamsMulti As New System.Drawing.Imaging.EncoderParameters(2)
-        Dim encoderParamsAdd As New System.Drawing.Imaging.EncoderParameters(1)
-        Dim encoderParamsFlush As New System.Drawing.Imaging.EncoderParameters(1)
 
         Dim encoder As System.Drawing.Imaging.Encoder
         encoder = New System.Drawing.Imaging.Encoder(System.Drawing.Imaging.Encoder.Compression.Guid) ' set encoding type.
-
-        Dim encoder2 As System.Drawing.Imaging.Encoder
-        encoder2 = New System.Drawing.Imaging.Encoder(System.Drawing.Imaging.Encoder.SaveFlag.Guid)   ' set flag type.
 
 
         ' initialize list of encoder parameters with one parameter.
         encoderParams.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder, 4)
 
-        ' initialize list of encoder parameters with two parameters.
-        encoderParamsMulti.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder, 4)
-        encoderParamsMulti.Param(1) = New System.Drawing.Imaging.EncoderParameter(encoder2, System.Drawing.Imaging.EncoderValue.MultiFrame)
-
-        ' initialize encoder parameters for a subsequent call to SaveAdd.
-        encoderParamsAdd.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder2, System.Drawing.Imaging.EncoderValue.FrameDimensionPage)
-
-        ' initialize encoder parameters for the flush process.
-        encoderParamsFlush.Param(0) = New System.Drawing.Imaging.EncoderParameter(encoder2, System.Drawing.Imaging.EncoderValue.Flush)
 
         Dim objPostStream As System.IO.MemoryStream
         Dim bytFrame() As Byte
@@ -170,41 +105,8 @@ Partial Public Class tiffViewer
         Select Case strFileExt.ToLower
             Case ".tif", ".tiff"
                 Try
-                    'Save the first image structure.
-                    If colPosts.Count = 0 Then
-                    Else
-                        objImage = colPosts(1).clone
-                        For intCount As Integer = 1 To colPosts.Count
-
-                            Select Case intCount
-                                Case 1
-                                    If colPosts.Count > 1 Then
-                                        'Save the first image frame.
-                                        objImage.Save(objPostStream, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Tiff), encoderParamsMulti)
-                                    Else
-                                        'If there's only one frame, just save the first image frame and don't set frames.
-                                        objImage.Save(objPostStream, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Tiff), encoderParams)
-                                    End If
-
-                                Case Else
-                                    'Add frames to the image structure.
-                                    'If you're saving a multi-frame image then you must call both Save and SaveAdd in some order. 
-                                    'Otherwise, .NET will throw an exception of type ArgumentException (Parameter is not valid.). 
-                                    'Note too, as stated in the first point, that the first call to Save or SaveAdd must have its EncoderParameters set to EncoderValue.MultiFrame.
-                                    'The call to Save, instead of SaveAdd, must have the Compression encoder parameter.
-                                    'Each SaveAdd must have an Encoder parameter of EncoderValue.FrameDimensionPage.
-                                    objImage.SaveAdd(colPosts(intCount).clone, encoderParamsAdd)
-                            End Select
-                        Next
-                    End If
-
-                    'Flush resources.
-                    If colPosts.Count > 1 Then
-                        'To close the file where the multiple frames are saved, you call the Flush method of the Image class. 
-                        'You must pass to the Flush method an EncoderParameters object whose Param property contains an EncoderParameter
-                        'object for which the Encoder property is SaveFlag.Flush. 
-                        objImage.SaveAdd(encoderParamsFlush)
-                    End If
+                    'Encode the posted images as the pages of one TIFF.
+                    SaveTiffPages(colPosts, objPostStream)
 
                 Catch ex As Exception
                     MsgBox("Encoder Failed!")
@@ -303,6 +205,44 @@ Partial Public Class tiffViewer
 
         Return blnSuccess
     End Function
+
+    ''' <summary>
+    ''' Writes the images as the pages of one TIFF to objTarget. GDI+ under Mono cannot add frames
+    ''' to an image (Image.SaveAdd is not implemented there), so the pages are written with LibTiff.
+    ''' </summary>
+    Private Shared Sub SaveTiffPages(ByVal colPages As Collection, ByVal objTarget As System.IO.Stream)
+        Dim objBuffer As New System.IO.MemoryStream
+        Using tif As Tiff = Tiff.ClientOpen("pages", "w", objBuffer, New TiffStream)
+            For Each objPage As Image In colPages
+                Using bmpPage As New Bitmap(objPage)
+                    Dim objPixels As System.Drawing.Imaging.BitmapData = bmpPage.LockBits(New Rectangle(0, 0, bmpPage.Width, bmpPage.Height), System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+                    tif.SetField(TiffTag.IMAGEWIDTH, bmpPage.Width)
+                    tif.SetField(TiffTag.IMAGELENGTH, bmpPage.Height)
+                    tif.SetField(TiffTag.SAMPLESPERPIXEL, 3)
+                    tif.SetField(TiffTag.BITSPERSAMPLE, 8)
+                    tif.SetField(TiffTag.PHOTOMETRIC, Photometric.RGB)
+                    tif.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG)
+                    tif.SetField(TiffTag.COMPRESSION, Compression.LZW)
+                    tif.SetField(TiffTag.ROWSPERSTRIP, bmpPage.Height)
+                    'GDI+ keeps blue, green, red; TIFF wants red, green, blue.
+                    Dim bytRow(bmpPage.Width * 3 - 1) As Byte
+                    For intRow As Integer = 0 To bmpPage.Height - 1
+                        System.Runtime.InteropServices.Marshal.Copy(objPixels.Scan0 + intRow * objPixels.Stride, bytRow, 0, bytRow.Length)
+                        For intByte As Integer = 0 To bytRow.Length - 1 Step 3
+                            Dim bytBlue As Byte = bytRow(intByte)
+                            bytRow(intByte) = bytRow(intByte + 2)
+                            bytRow(intByte + 2) = bytBlue
+                        Next
+                        tif.WriteScanline(bytRow, intRow)
+                    Next
+                    tif.WriteDirectory()
+                    bmpPage.UnlockBits(objPixels)
+                End Using
+            Next
+        End Using
+        Dim bytPages() As Byte = objBuffer.ToArray
+        objTarget.Write(bytPages, 0, bytPages.Length)
+    End Sub
 
     Private Sub RenameFile(ByVal sNewFileName As String, ByVal bytNewImage As Byte())
         sNewFileName = m_strFileName.Substring(0, m_strFileName.LastIndexOf("\"c) + 1) & sNewFileName

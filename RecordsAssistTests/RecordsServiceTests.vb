@@ -1,0 +1,115 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports BriraFen.PharmacyDivision.RecordsAssist
+Imports RecordsService
+
+Public Class RecordsServiceTests
+    Inherits RecordsAssistTest
+
+    Private ReadOnly m_server As RecordsServer
+    Private ReadOnly m_address As String
+
+    Public Sub New()
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        m_address = "http://127.0.0.1:" & port & "/"
+        m_server = New RecordsServer(m_address, Path.Combine(Folder, "service"), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "patients.xml"))
+        m_server.Start()
+    End Sub
+
+    Public Overrides Sub Dispose()
+        m_server.Stop()
+        MyBase.Dispose()
+    End Sub
+
+    Private Function StartWithService() As frmMedRecords
+        Dim form As frmMedRecords = StartMainWindow()
+        frmMedRecords.Config.DataTarget = m_address & "Services/RecordsAssist.asmx"
+        Return form
+    End Function
+
+    Private Sub Find(ByVal form As frmMedRecords, ByVal name As String)
+        form.txtName.Text = name
+        CallPrivate(form, "FindPatient")
+    End Sub
+
+    <Fact>
+    Public Sub FindPatientWithOneMatchShowsThePatient()
+        Using form As frmMedRecords = StartWithService()
+            Find(form, "smith, jo")
+
+            Assert.Equal("Records Assist | Patient # 101", form.Text)
+            Assert.Equal("Smith, John", form.txtName.Text)
+            Assert.Equal("Springfield", form.lblCity.Text)
+            Assert.Equal(101, GetPrivate(form, "lngPatientID"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FindPatientWithSeveralMatchesTakesTheRowChosenInTheSearchList()
+        Using form As frmMedRecords = StartWithService()
+            Answering(Function(dialog, text)
+                          Dim search As frmSearch = TryCast(dialog, frmSearch)
+                          search.grdPatients.CurrentRowIndex = 1
+                          search.cmdOK.PerformClick()
+                          Return Nothing
+                      End Function, Sub() Find(form, "Jones"))
+            Assert.Equal("Records Assist | Patient # 103", form.Text)
+
+            Answering(Function(dialog, text)
+                          CallPrivate(TryCast(dialog, frmSearch).grdPatients, "OnDoubleClick", EventArgs.Empty)
+                          Return Nothing
+                      End Function, Sub() Find(form, "Jones"))
+            Assert.Equal("Records Assist | Patient # 102", form.Text)
+
+            Answering(Function(dialog, text) "Cancel", Sub() Find(form, "Jones"))
+            Assert.Equal("Records Assist | No Patient", form.Text)
+            Assert.Equal("", form.lblCity.Text)
+
+            Answering(Function(dialog, text) "OK", Sub() Find(form, "Nobody"))
+            Assert.Equal("No patient found by that name", Seen.Last())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PostInDatabaseModeStoresTheChosenPagesForThePatient()
+        Dim document As String = MakeDocument("record.tif", 3)
+        Using form As frmMedRecords = StartWithService()
+            frmMedRecords.Config.SendToRSSFTP = False
+            Find(form, "Smith, John")
+            CallPrivate(form, "loadImage", document)
+            MovePagesToPostList(form.TiffViewer1, 2)
+            form.TiffViewer1.cboPostName.SelectedIndex = 0
+
+            CallPrivate(form, "PostRecord")
+
+            Dim record As XmlElement = LoadRecords().DocumentElement("Record")
+            Assert.Equal("101", record.GetAttribute("UserID"))
+            Assert.Equal("2", record.GetAttribute("PageCount"))
+            Assert.Equal("Medical Records", record.GetAttribute("FileDesc"))
+            Using stored As Image = Image.FromFile(Path.Combine(Folder, "service", record.GetAttribute("FileName")))
+                Assert.Equal(2, stored.GetFrameCount(Imaging.FrameDimension.Page))
+            End Using
+            Assert.Empty(form.TiffViewer1.lstPosts.Items)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PostWithoutPatientAsksForOne()
+        Using form As frmMedRecords = StartWithService()
+            CallPrivate(form, "loadImage", MakeDocument("record.tif", 1))
+            MovePagesToPostList(form.TiffViewer1, 1)
+            Answering(Function(dialog, text) "OK", Sub() CallPrivate(form, "PostRecord"))
+            Assert.Equal({"Please select patient!"}, Seen)
+            Assert.False(File.Exists(Path.Combine(Folder, "service", "records.xml")))
+        End Using
+    End Sub
+
+    Friend Function LoadRecords() As XmlDocument
+        Dim records As New XmlDocument
+        records.Load(Path.Combine(Folder, "service", "records.xml"))
+        Return records
+    End Function
+End Class
