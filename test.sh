@@ -8,4 +8,4 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 # The runner goes beside the tests, so that the program folder (Application.StartupPath) is theirs.
 cd RecordsAssistTests/bin/Debug/net48
 cp -n "$packages"/xunit.runner.console/2.9.3/tools/net48/* .
-MONO_IOMAP=all mono xunit.console.exe RecordsAssistTests.dll -noshadow "$@"
+MONO_IOMAP=all MONO_MANAGED_WATCHER=1 mono xunit.console.exe RecordsAssistTests.dll -noshadow "$@"

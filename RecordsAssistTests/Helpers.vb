@@ -37,6 +37,7 @@ Public MustInherit Class RecordsAssistTest
         CallPrivate(form, "populateFiles")
         form.RSAppLog = New AppLogs(Folder, "RecordsAssist", frmMedRecords.Config.Company, frmMedRecords.Config.Email, frmMedRecords.Config.Phone, frmMedRecords.Config.License, "1.0", "0", "", False)
         form.chkDelete.Checked = frmMedRecords.Config.DeleteFile
+        CallPrivate(form.lstFolders, "CreateHandle")
         Return form
     End Function
 
