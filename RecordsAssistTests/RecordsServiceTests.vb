@@ -97,6 +97,42 @@ Public Class RecordsServiceTests
     End Sub
 
     <Fact>
+    Public Sub PostByOtherFtpUploadsTheFileAndRecordsItsName()
+        'Needs the FTP server that ftp-server.sh starts.
+        Dim uploaded As String = "/home/recordsftp/images/ID000000001.tif"
+        File.Delete(uploaded)
+        Dim document As String = MakeDocument("record.tif", 3)
+        Using form As frmMedRecords = StartWithService()
+            With frmMedRecords.Config
+                .SendToRSSFTP = False
+                .SendToOtherFTP = True
+                .FTPHostName = "127.0.0.1"
+                .FTPUserName = "recordsftp"
+                .FTPPassword = "recordsftp"
+                .WebsiteImageFolder = "images"
+            End With
+            Find(form, "Smith, John")
+            CallPrivate(form, "loadImage", document)
+            MovePagesToPostList(form.TiffViewer1, 2)
+            'The name is picked in the combo box, which so holds the focus in the viewer.
+            form.TiffViewer1.ActiveControl = form.TiffViewer1.cboPostName
+            form.TiffViewer1.cboPostName.SelectedIndex = 0
+
+            CallPrivate(form, "PostRecord")
+
+            Assert.Contains("226 ", form.TiffViewer1.RichTextBoxFTPDisplay.Text)
+            Assert.DoesNotContain("recordsftp", form.TiffViewer1.RichTextBoxFTPDisplay.Text)
+            Dim record As XmlElement = LoadRecords().DocumentElement("Record")
+            Assert.Equal("ID000000001.tif", record.GetAttribute("FileName"))
+            Assert.Equal("2", record.GetAttribute("PageCount"))
+            Using stored As Image = Image.FromFile(uploaded)
+                Assert.Equal(2, stored.GetFrameCount(Imaging.FrameDimension.Page))
+            End Using
+            Assert.Equal({"record.tif"}, Directory.GetFiles(Folder, "*.tif").Select(AddressOf Path.GetFileName))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PostWithoutPatientAsksForOne()
         Using form As frmMedRecords = StartWithService()
             CallPrivate(form, "loadImage", MakeDocument("record.tif", 1))

@@ -245,7 +245,7 @@ Partial Public Class tiffViewer
     End Sub
 
     Private Sub RenameFile(ByVal sNewFileName As String, ByVal bytNewImage As Byte())
-        sNewFileName = m_strFileName.Substring(0, m_strFileName.LastIndexOf("\"c) + 1) & sNewFileName
+        sNewFileName = m_strFileName.Substring(0, m_strFileName.LastIndexOfAny({"\"c, "/"c}) + 1) & sNewFileName
         Dim FileStream As New System.IO.FileStream(sNewFileName, System.IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.ReadWrite, bytNewImage.Length)
         FileStream.Write(bytNewImage, 0, bytNewImage.Length)
         If Not FileStream Is Nothing Then

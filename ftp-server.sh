@@ -1,0 +1,27 @@
+#!/usr/bin/env bash
+# Starts Debian's vsftpd on 127.0.0.1, port 21, for posting by "other FTP" (needs root).
+# Options: FTP host name 127.0.0.1, user name recordsftp, password recordsftp, website
+# image folder images. Posted files land in /home/recordsftp/images.
+set -e
+id recordsftp >/dev/null 2>&1 || useradd -m -s /bin/bash recordsftp
+echo recordsftp:recordsftp | chpasswd
+mkdir -p /home/recordsftp/images /var/run/vsftpd/empty
+chown recordsftp: /home/recordsftp/images
+cat > /tmp/recordsassist-vsftpd.conf <<EOF
+listen=YES
+listen_address=127.0.0.1
+background=YES
+anonymous_enable=NO
+local_enable=YES
+write_enable=YES
+local_umask=022
+chroot_local_user=YES
+allow_writeable_chroot=YES
+seccomp_sandbox=NO
+pasv_enable=YES
+secure_chroot_dir=/var/run/vsftpd/empty
+pam_service_name=vsftpd
+EOF
+pkill -x vsftpd || true
+sleep 0.5
+vsftpd /tmp/recordsassist-vsftpd.conf
