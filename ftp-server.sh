@@ -18,7 +18,6 @@ local_umask=022
 chroot_local_user=YES
 allow_writeable_chroot=YES
 seccomp_sandbox=NO
-pasv_enable=YES
 secure_chroot_dir=/var/run/vsftpd/empty
 pam_service_name=vsftpd
 EOF
