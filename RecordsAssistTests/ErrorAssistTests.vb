@@ -1,3 +1,4 @@
+Imports BriraFen.PharmacyDivision.RecordsAssist
 Imports BriraFen.SharedComponents.ErrorAssist
 
 Public Class ErrorAssistTests
@@ -21,30 +22,50 @@ Public Class ErrorAssistTests
     End Sub
 
     <Fact>
-    Public Sub DontSendKeepsTheCommentInTheLogOnly()
-        Dim logs As New AppLogs(Folder, "RecordsAssist", "Corner Pharmacy", "", "", "", "1.0", "0", "", False)
+    Public Sub DontSendAfterPreviewKeepsTheCommentInTheLogOnlyAndEnablesTheMainWindow()
+        Using main As frmMedRecords = StartMainWindow()
+            main.Show()
+            Dim stage As Integer = 0
+            Dim enabledAfterPreview As Boolean
+            Answering(Function(form, text)
+                          If TypeOf form Is frmPrint Then stage = 2 : Return "Continue"
+                          Dim input As frmInput = TryCast(form, frmInput)
+                          If input Is Nothing Then Return "No"
+                          If stage = 0 Then
+                              stage = 1
+                              input.txtComment.Text = "after a scan"
+                              'Clicked after this tick, so that later ticks answer the preview.
+                              input.BeginInvoke(New Action(AddressOf input.cmdPreview.PerformClick))
+                          ElseIf stage = 2 Then
+                              enabledAfterPreview = input.Enabled
+                              'A disabled dialog takes no click: enabled here so that a failing run ends.
+                              input.Enabled = True
+                              Return "Dont Send"
+                          End If
+                          Return Nothing
+                      End Function,
+                      Sub() main.RSAppLog.LogError("Disk full", "61", "RecordsAssist", 0, "frmMedRecords:PostRecord", "", True, False, True, True))
 
-        Answering(Function(form, text)
-                      If TypeOf form Is frmInput Then DirectCast(form, frmInput).txtComment.Text = "after a scan"
-                      Return "Dont Send"
-                  End Function,
-                  Sub() logs.LogError("Disk full", "61", "RecordsAssist", 0, "frmMedRecords:PostRecord", "", True, False, True, True))
-
-        Dim log As New XmlDocument
-        log.Load(Path.Combine(Folder, "RecordsAssist_ErrorLog.xml"))
-        Assert.Equal("after a scan", log.SelectSingleNode("/ErrorLogs/Error").Attributes("Comments").Value)
-        Assert.Single(Seen)
+            Dim log As New XmlDocument
+            log.Load(Path.Combine(Folder, "RecordsAssist_ErrorLog.xml"))
+            Assert.Equal("after a scan", log.SelectSingleNode("/ErrorLogs/Error").Attributes("Comments").Value)
+            Assert.DoesNotContain(Seen, Function(seenText) seenText.StartsWith("This computer"))
+            Assert.True(enabledAfterPreview)
+            Assert.True(main.Enabled)
+        End Using
     End Sub
 
     <Fact>
     Public Sub SendThatCannotReachTheErrorServiceOffersThePrintOut()
-        Dim logs As New AppLogs(Folder, "RecordsAssist", "", "", "", "", "1.0", "0", "", False)
+        Using main As frmMedRecords = StartMainWindow()
+            main.Show()
+            Answering(Function(form, text) If(TypeOf form Is frmInput, "Send Error", "No"),
+                      Sub() main.RSAppLog.LogError("Disk full", "61", "RecordsAssist", 0, "frmMedRecords:PostRecord", "", True, False, True, True))
 
-        Answering(Function(form, text) If(TypeOf form Is frmInput, "Send Error", "No"),
-                  Sub() logs.LogError("Disk full", "61", "RecordsAssist", 0, "frmMedRecords:PostRecord", "", True, False, True, True))
-
-        Assert.Equal(2, Seen.Count)
-        Assert.StartsWith("This computer does not support sending messages through WebServices.", Seen(1))
+            Assert.Equal(2, Seen.Count)
+            Assert.StartsWith("This computer does not support sending messages through WebServices.", Seen(1))
+            Assert.True(main.Enabled)
+        End Using
     End Sub
 
     <Fact>

@@ -29,6 +29,8 @@ Public MustInherit Class RecordsAssistTest
     ''' <summary>Builds the main window and sets up what its Load sets, without checkUnlock.</summary>
     Friend Function StartMainWindow() As frmMedRecords
         Dim form As New frmMedRecords
+        'So that showing the window does not run Load, and with it checkUnlock.
+        RemoveHandler form.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), form, "frmMedRecords_Load"), EventHandler)
         frmMedRecords.Config = New clsConfig
         frmMedRecords.Config.DefaultFolder = Folder
         form.FileSystemWatcher1.Filter = "*.tif"

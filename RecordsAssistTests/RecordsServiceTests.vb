@@ -50,6 +50,7 @@ Public Class RecordsServiceTests
     <Fact>
     Public Sub FindPatientWithSeveralMatchesTakesTheRowChosenInTheSearchList()
         Using form As frmMedRecords = StartWithService()
+            form.Show()
             Answering(Function(dialog, text)
                           Dim search As frmSearch = TryCast(dialog, frmSearch)
                           search.grdPatients.CurrentRowIndex = 1
@@ -57,6 +58,7 @@ Public Class RecordsServiceTests
                           Return Nothing
                       End Function, Sub() Find(form, "Jones"))
             Assert.Equal("Records Assist | Patient # 103", form.Text)
+            Assert.True(form.Enabled)
 
             Answering(Function(dialog, text)
                           CallPrivate(TryCast(dialog, frmSearch).grdPatients, "OnDoubleClick", EventArgs.Empty)
@@ -67,6 +69,7 @@ Public Class RecordsServiceTests
             Answering(Function(dialog, text) "Cancel", Sub() Find(form, "Jones"))
             Assert.Equal("Records Assist | No Patient", form.Text)
             Assert.Equal("", form.lblCity.Text)
+            Assert.True(form.Enabled)
 
             Answering(Function(dialog, text) "OK", Sub() Find(form, "Nobody"))
             Assert.Equal("No patient found by that name", Seen.Last())
@@ -93,6 +96,10 @@ Public Class RecordsServiceTests
                 Assert.Equal(2, stored.GetFrameCount(Imaging.FrameDimension.Page))
             End Using
             Assert.Empty(form.TiffViewer1.lstPosts.Items)
+
+            MovePagesToPostList(form.TiffViewer1, 1)
+            form.TiffViewer1.cboPostName.SelectedIndex = 0
+            Assert.True(form.ToolBar.Buttons(3).Enabled)
         End Using
     End Sub
 
@@ -114,11 +121,13 @@ Public Class RecordsServiceTests
             Find(form, "Smith, John")
             CallPrivate(form, "loadImage", document)
             MovePagesToPostList(form.TiffViewer1, 2)
-            'The name is picked in the combo box, which so holds the focus in the viewer.
-            form.TiffViewer1.ActiveControl = form.TiffViewer1.cboPostName
             form.TiffViewer1.cboPostName.SelectedIndex = 0
 
-            CallPrivate(form, "PostRecord")
+            'An error would open the comment dialog.
+            Answering(Function(dialog, text) "Dont Send",
+                      Sub() CallPrivate(form, "ToolBar_ButtonClick", form.ToolBar, New ToolBarButtonClickEventArgs(form.btnPost)))
+
+            Assert.Empty(Seen)
 
             Assert.Contains("226 ", form.TiffViewer1.RichTextBoxFTPDisplay.Text)
             Assert.DoesNotContain("recordsftp", form.TiffViewer1.RichTextBoxFTPDisplay.Text)

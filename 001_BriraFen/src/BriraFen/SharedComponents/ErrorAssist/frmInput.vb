@@ -26,9 +26,9 @@ Friend Class frmInput
 		m_blnSend = False
 		' The node must already carry a Comments attribute, or this throws.
 		m_xmlErrorMessage.Attributes("Comments").Value = Trim(Me.txtComment.Text)
-		' Hiding ends ShowDialog but keeps the form, so the caller can still read Send and
+		' Closing ends ShowDialog but keeps the form, so the caller can still read Send and
 		' ErrorMessage.
-		Me.Hide()
+		Me.Close()
 	End Sub
 	Private Sub cmdPreview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPreview.Click
 		With New frmPrint
@@ -40,7 +40,7 @@ Friend Class frmInput
 	Private Sub cmdSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSend.Click
 		m_blnSend = True
 		m_xmlErrorMessage.Attributes("Comments").Value = Trim(Me.txtComment.Text)
-		Me.Hide()
+		Me.Close()
 	End Sub
 End Class
 End Namespace

@@ -30,8 +30,8 @@ Friend Class frmPrint
 	End Property
 
 	Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
-		' Hiding keeps this instance and its report text for a later Show.
-		Me.Hide()
+		' Closing a dialog keeps this instance and its report text for a later ShowDialog.
+		Me.Close()
 	End Sub
 	
 	Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click

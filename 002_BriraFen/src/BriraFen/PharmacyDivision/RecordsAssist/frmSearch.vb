@@ -43,19 +43,19 @@ Namespace BriraFen.PharmacyDivision.RecordsAssist
 		Private Sub grdPatients_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdPatients.DoubleClick
 			' The grid's current row index, read by the caller through rowID.
 			m_lngRowID = grdPatients.CurrentRowIndex
-			' Hide keeps the form and m_lngRowID alive for the caller to read rowID.
-			Me.Hide()
+			' Closing a dialog keeps the form and m_lngRowID alive for the caller to read rowID.
+			Me.Close()
 		End Sub
 
 		Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
 			' -1 tells the caller no record was chosen.
 			m_lngRowID = -1
-			Me.Hide()
+			Me.Close()
 		End Sub
 
 		Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
 			m_lngRowID = grdPatients.CurrentRowIndex
-			Me.Hide()
+			Me.Close()
 		End Sub
 
 	End Class

@@ -328,7 +328,7 @@ Partial Public Class tiffViewer
         thread = Me.ActiveControl
         Me.RichTextBoxFTPDisplay.Focus()
         Me.RichTextBoxFTPDisplay.ScrollToCaret()
-        thread.Focus()
+        If thread IsNot Nothing Then thread.Focus()
     End Sub
 
     Private Sub oFTP_ServerReplied(ByVal ServerReply As String) Handles oFTP.ServerReplied
@@ -341,7 +341,7 @@ Partial Public Class tiffViewer
         thread = Me.ActiveControl
         Me.RichTextBoxFTPDisplay.Focus()
         Me.RichTextBoxFTPDisplay.ScrollToCaret()
-        thread.Focus()
+        If thread IsNot Nothing Then thread.Focus()
     End Sub
 
     Private Sub oFTP_ErrorOccurred(ByVal nErrorCode As Integer, ByVal sErrMessage As String) Handles oFTP.ErrorOccured
@@ -353,7 +353,7 @@ Partial Public Class tiffViewer
         thread = Me.ActiveControl
         Me.RichTextBoxFTPDisplay.Focus()
         Me.RichTextBoxFTPDisplay.ScrollToCaret()
-        thread.Focus()
+        If thread IsNot Nothing Then thread.Focus()
     End Sub
 
     Private Sub oFTP_Transferring(ByVal nTransferred As Integer, ByVal nTotalFile As Integer) Handles oFTP.Transferring
@@ -460,6 +460,7 @@ Partial Public Class tiffViewer
         colPosts = New Collection
 
         Me.cboPostName.Text = ""
+        Me.cboPostName.SelectedIndex = -1
 
         RaiseEvent postReady(False, m_blnLoaded)
     End Sub
@@ -593,7 +594,7 @@ Partial Public Class tiffViewer
         Next
     End Sub
 
-    Private Sub cboPostName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPostName.TextChanged
+    Private Sub cboPostName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPostName.TextChanged, cboPostName.SelectedIndexChanged
         'If all regions are met, inform form that posting is ready (all parts up to "Send to RecordsAssist" menu item are complete).  Otherwise, disable menu item.
         If colPosts.Count > 0 And cboPostName.Text <> "" Then
             RaiseEvent postReady(True, m_blnLoaded)
