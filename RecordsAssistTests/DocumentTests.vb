@@ -27,6 +27,8 @@ Public Class DocumentTests
             Dim names As Func(Of String()) = Function() form.lstFolders.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
             MakePage("new.tif", 10, Color.White)
             Assert.True(PumpUntil(Function() names().SequenceEqual({"new.tif"})))
+            form.mnuOpenFile.PerformClick()
+            Assert.Empty(form.TiffViewer1.pnlThumbnails.Controls)
 
             ' Linux lets an open file be deleted; what cannot be deleted here is a folder.
             form.lstFolders.Items(0).Selected = True
@@ -68,6 +70,11 @@ Public Class DocumentTests
             Assert.Equal(CInt(width * 1.25), viewer.pctView.Width)
             viewer.UnZoom()
             Assert.Equal(width, viewer.pctView.Width)
+            MovePagesToPostList(viewer, 2)
+            viewer.lstPosts.SelectedIndex = 0
+            CallPrivate(viewer, "lstPosts_DoubleClick", viewer.lstPosts, EventArgs.Empty)
+            MovePagesToPostList(viewer, 1)
+            Assert.Equal(2, viewer.lstPosts.Items.Count)
         End Using
     End Sub
 
@@ -78,6 +85,14 @@ Public Class DocumentTests
         Using form As frmMedRecords = StartMainWindow()
             Dim viewer As tiffViewer = Open(form, "record.tif")
             MovePagesToPostList(viewer, 1)
+
+            'Cancel in the save dialog cancels the close, and with it the opening of another file.
+            Answering(Function(dialog, text) If(dialog.GetType().Name <> "MessageBoxForm", "Cancel", If(text.StartsWith("Images not posted"), "No", If(text.StartsWith("Save remaining"), "Yes", "OK"))),
+                      Sub() Open(form, "record.tif"))
+            Assert.DoesNotContain(Seen, Function(text) text.StartsWith("Save failed"))
+            Assert.Equal(2, viewer.pnlThumbnails.Controls.Count)
+            Assert.Equal(1, viewer.lstPosts.Items.Count)
+            Seen.Clear()
 
             Answering(Function(dialog, text)
                           If dialog Is Nothing OrElse dialog.GetType().Name <> "MessageBoxForm" Then

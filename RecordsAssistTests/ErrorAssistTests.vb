@@ -26,7 +26,7 @@ Public Class ErrorAssistTests
         Using main As frmMedRecords = StartMainWindow()
             main.Show()
             Dim stage As Integer = 0
-            Dim enabledAfterPreview As Boolean
+            Dim enabledAfterPreview, enterKept As Boolean
             Answering(Function(form, text)
                           If TypeOf form Is frmPrint Then stage = 2 : Return "Continue"
                           Dim input As frmInput = TryCast(form, frmInput)
@@ -34,6 +34,13 @@ Public Class ErrorAssistTests
                           If stage = 0 Then
                               stage = 1
                               input.txtComment.Text = "after a scan"
+                              'Enter, typed in the comment, is the box's own key and does not send.
+                              input.txtComment.Select(input.txtComment.TextLength, 0)
+                              Dim enter As Message = Message.Create(input.txtComment.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+                              enterKept = Not input.txtComment.PreProcessMessage(enter)
+                              CallPrivate(input.txtComment, "WndProc", enter)
+                              Dim enterChar As Message = Message.Create(input.txtComment.Handle, &H102, New IntPtr(13), IntPtr.Zero)
+                              CallPrivate(input.txtComment, "WndProc", enterChar)
                               'Clicked after this tick, so that later ticks answer the preview.
                               input.BeginInvoke(New Action(AddressOf input.cmdPreview.PerformClick))
                           ElseIf stage = 2 Then
@@ -48,7 +55,8 @@ Public Class ErrorAssistTests
 
             Dim log As New XmlDocument
             log.Load(Path.Combine(Folder, "RecordsAssist_ErrorLog.xml"))
-            Assert.Equal("after a scan", log.SelectSingleNode("/ErrorLogs/Error").Attributes("Comments").Value)
+            Assert.True(enterKept)
+            Assert.Equal("after a scan" & vbLf, log.SelectSingleNode("/ErrorLogs/Error").Attributes("Comments").Value.Replace(vbCr, ""))
             Assert.DoesNotContain(Seen, Function(seenText) seenText.StartsWith("This computer"))
             Assert.True(enabledAfterPreview)
             Assert.True(main.Enabled)
@@ -80,6 +88,22 @@ Public Class ErrorAssistTests
         Assert.Equal("Start Application", events(0).Attributes("EventType").Value)
         Assert.Equal("Scan", events(1).Attributes("EventType").Value)
         Assert.Equal("2 pages", events(1).Attributes("Data").Value)
+
+        'A notepad.exe first on PATH that notes the file it is asked to open.
+        Dim opened As String = Path.Combine(Folder, "opened.txt")
+        File.WriteAllText(Path.Combine(Folder, "notepad.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(Folder, "notepad.exe")).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Folder & ":" & searchPath)
+        Try
+            logs.OpenAppLog()
+            Assert.True(PumpUntil(Function() File.Exists(opened)))
+            logs.OpenErrorLog()
+            Assert.True(PumpUntil(Function() File.ReadAllLines(opened).Length = 2))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+        Assert.Equal({Folder & "\RecordsAssist_Log.xml", Folder & "\RecordsAssist_ErrorLog.xml"}, File.ReadAllLines(opened))
     End Sub
 
     <Fact>

@@ -60,6 +60,14 @@ Public Class RecordsServiceTests
             Assert.Equal("Records Assist | Patient # 103", form.Text)
             Assert.True(form.Enabled)
 
+            'Closed with the window's close box: no one is chosen, and Post has no patient.
+            Answering(Function(dialog, text)
+                          dialog.Close()
+                          Return Nothing
+                      End Function, Sub() Find(form, "Jones"))
+            Assert.Equal("Records Assist | No Patient", form.Text)
+            Assert.Equal(0, GetPrivate(form, "lngPatientID"))
+
             Answering(Function(dialog, text)
                           CallPrivate(TryCast(dialog, frmSearch).grdPatients, "OnDoubleClick", EventArgs.Empty)
                           Return Nothing
@@ -100,6 +108,11 @@ Public Class RecordsServiceTests
             MovePagesToPostList(form.TiffViewer1, 1)
             form.TiffViewer1.cboPostName.SelectedIndex = 0
             Assert.True(form.ToolBar.Buttons(3).Enabled)
+
+            'A small page ends with its bits per sample (8, 8, 8), not with the stream's unused buffer.
+            CallPrivate(form, "PostRecord")
+            Dim small() As Byte = File.ReadAllBytes(Path.Combine(Folder, "service", LoadRecords().DocumentElement.LastChild.Attributes("FileName").Value))
+            Assert.NotEqual(0, small.Reverse().Take(8).Max())
         End Using
     End Sub
 
@@ -116,16 +129,24 @@ Public Class RecordsServiceTests
                 .FTPHostName = "127.0.0.1"
                 .FTPUserName = "recordsftp"
                 .FTPPassword = "recordsftp"
-                .WebsiteImageFolder = "images"
+                .WebsiteImageFolder = "missing"
             End With
             Find(form, "Smith, John")
             CallPrivate(form, "loadImage", document)
             MovePagesToPostList(form.TiffViewer1, 2)
             form.TiffViewer1.cboPostName.SelectedIndex = 0
+            Dim post As Action = Sub() CallPrivate(form, "ToolBar_ButtonClick", form.ToolBar, New ToolBarButtonClickEventArgs(form.btnPost))
 
+            'A folder the server refuses: the file stays here, nothing is recorded, the pages stay.
             'An error would open the comment dialog.
-            Answering(Function(dialog, text) "Dont Send",
-                      Sub() CallPrivate(form, "ToolBar_ButtonClick", form.ToolBar, New ToolBarButtonClickEventArgs(form.btnPost)))
+            Answering(Function(dialog, text) "Dont Send", post)
+            Assert.Contains("Upload of ID000000001.tif failed.", form.TiffViewer1.RichTextBoxFTPDisplay.Text)
+            Assert.True(File.Exists(Path.Combine(Folder, "ID000000001.tif")))
+            Assert.False(File.Exists(Path.Combine(Folder, "service", "records.xml")))
+            Assert.Equal(2, form.TiffViewer1.lstPosts.Items.Count)
+
+            frmMedRecords.Config.WebsiteImageFolder = "images"
+            Answering(Function(dialog, text) "Dont Send", post)
 
             Assert.Empty(Seen)
 

@@ -8,7 +8,7 @@ Public Class StartTests
         SaveSetting("RecordsAssist", "Settings", "Company", "Corner Pharmacy")
         MakePage("a.tif", 20, Color.White)
         MakePage("b.tif", 20, Color.White)
-        File.WriteAllText(Path.Combine(Folder, "notes.txt"), "not a page")
+        File.WriteAllText(Path.Combine(Folder, "tiff-notes.txt"), "not a page")
 
         Using form As frmMedRecords = StartMainWindow()
             Assert.Equal("Corner Pharmacy", frmMedRecords.Config.Company)

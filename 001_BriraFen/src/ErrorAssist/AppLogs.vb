@@ -227,9 +227,9 @@ Public Class AppLogs
 		Dim strLogPath As String = Me.m_strAppPath
 		Dim strAppName As String = Me.m_strAppProductName
 		Try
-			' Spaces are dropped rather than replaced. For example, "C:\Rx" and "Rx Manager" give
-			' "C:\Rx\RxManagerError.log". The quotes keep a path with spaces as one argument.
-			cmdText = "notepad.exe """ & strLogPath & "\" & Replace(strAppName, " ", "") & "Error.log"""
+			' The error log New writes. For example, "C:\Rx" and "Rx Manager" give
+			' "C:\Rx\Rx_Manager_ErrorLog.xml". The quotes keep a path with spaces as one argument.
+			cmdText = "notepad.exe """ & Me.m_strErrorFile & """"
 			Shell(cmdText, AppWinStyle.NormalFocus)
 		Catch ex As Exception
 			strMessage = "Error Assist has encountered an error, Please call Harbor Lane Systems" & vbNewLine & "at (555)010-0147 and inform us of this error." & vbNewLine & "Description: " & Err.Description _
@@ -242,8 +242,8 @@ Public Class AppLogs
 		Dim strLogPath As String = Me.m_strAppPath
 		Dim strAppName As String = Me.m_strAppProductName
 		Try
-			' The same rule gives "C:\Rx\RxManager.log".
-			cmdText = "notepad.exe """ & strLogPath & "\" & Replace(strAppName, " ", "") & ".log"""
+			' The application log WriteLog saves, "C:\Rx\Rx_Manager_Log.xml".
+			cmdText = "notepad.exe """ & Me.m_strAppFile & """"
 			Shell(cmdText, AppWinStyle.NormalFocus)
 		Catch ex As Exception
 			strMessage = "Error Assist has encountered an error, Please call Harbor Lane Systems" & vbNewLine & "at (555)010-0147 and inform us of this error." & vbNewLine & "Description: " & Err.Description _

@@ -29,8 +29,8 @@ Friend Class clsConfig
     Dim strQuery As String
     Dim strFilename As String
     ''' <summary>
-    ''' Set by every setter and by DeleteFileNames, but not by createNode. Nodes added by getters or
-    ''' AddFileNames are written only if a later change sets this flag before SaveConfig.
+    ''' Set by every setter, AddFileNames and DeleteFileNames, but not by createNode. Nodes added by
+    ''' getters are written only if a later change sets this flag before SaveConfig.
     ''' </summary>
     Private m_blnConfigChanged As Boolean
 
@@ -295,6 +295,7 @@ Friend Class clsConfig
             Else
                 Call createNode("Description", "FileNames", vData)
             End If
+            m_blnConfigChanged = True
         End If
     End Sub
     Public Sub DeleteFileNames(ByRef vData As String)
@@ -332,7 +333,7 @@ Friend Class clsConfig
 
     Public Sub SaveConfig()
         ' An error while saving skips the reset below, so ConfigChanged stays True and a later
-        ' call writes again.
+        ' call writes again; the error goes on to the caller.
         On Error GoTo Bogus
         If Not m_XMLConfig Is Nothing Then
             If m_blnConfigChanged = True Then
@@ -344,6 +345,7 @@ Friend Class clsConfig
         On Error GoTo 0
         Exit Sub
 Bogus:
+        Throw Err.GetException()
     End Sub
 
 
@@ -357,8 +359,8 @@ Bogus:
 
         ' The settings file is read once here and written only by SaveConfig.
         strFilename = Application.StartupPath & "\RecordsAssist.xml"
-        ' Any error ends the constructor without raising. After a failed Load, m_XMLConfig is the
-        ' document created just before it. After a failed directory step, it stays Nothing.
+        ' Any error ends the constructor without raising. A failed directory step still loads the
+        ' file; a file that fails to load leaves settings that start again from the defaults.
         On Error GoTo errTest
         ' The default DefaultFolder points at Temp under the program folder, so that folder is
         ' created here.
@@ -376,6 +378,8 @@ Bogus:
         On Error GoTo 0
         Exit Sub
 errTest:
+        If m_XMLConfig Is Nothing Then Resume Next
+        If m_XMLConfig.DocumentElement Is Nothing Then Call CreateConfig()
     End Sub
 
     ''' <summary>

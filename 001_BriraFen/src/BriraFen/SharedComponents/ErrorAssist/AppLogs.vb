@@ -377,10 +377,10 @@ Public Class AppLogs
     Public Sub OpenErrorLog()
         Dim strAppError As String
         Try
-            ' Spaces are removed here, not replaced with underscores. For example, "My App" gives
-            ' notepad.exe "C:\App\MyAppError.log". The quotes keep a path with spaces as one
+            ' The error log New writes. For example, "My App" gives
+            ' notepad.exe "C:\App\My_App_ErrorLog.xml". The quotes keep a path with spaces as one
             ' argument.
-            strAppError = "notepad.exe """ + m_strAppPath + "\" + Replace(m_strAppProductName, " ", "") + "Error.log"""
+            strAppError = "notepad.exe """ + m_strErrorFile + """"
             ' With Wait set to False, Shell returns at once and the timeout of -1 has no effect.
             ' Notepad must be reachable through the search path.
             Call Shell(strAppError, AppWinStyle.MaximizedFocus, False, -1)
@@ -394,8 +394,8 @@ Public Class AppLogs
     Public Sub OpenAppLog()
         Dim strAppLog As String
         Try
-            ' For example, "My App" gives "C:\App\MyApp.log".
-            strAppLog = "notepad.exe """ + m_strAppPath + "\" + Replace(m_strAppProductName, " ", "") + ".log"""
+            ' For example, "My App" gives "C:\App\My_App_Log.xml".
+            strAppLog = "notepad.exe """ + m_strAppFile + """"
             Call Shell(strAppLog, AppWinStyle.MaximizedFocus, False, -1)
         Catch ex As Exception
             strMessage = "Error Assist has encountered an error, Please call Example Vendor" + Microsoft.VisualBasic.ControlChars.NewLine + "at (555)010-0199 and inform us of this error." + Microsoft.VisualBasic.ControlChars.NewLine + "Description: " + Err.Description + Microsoft.VisualBasic.ControlChars.NewLine + _

@@ -60,7 +60,9 @@ Namespace BriraFen.SharedComponents.ErrorAssist
                 ' PrintPage.
                 AddHandler pd.PrintPage, AddressOf pd_PrintPage
                 pd.Print()
+                pd.Dispose()
             Finally
+                printFont.Dispose()
             End Try
         End Sub
 

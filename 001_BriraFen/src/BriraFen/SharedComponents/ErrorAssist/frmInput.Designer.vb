@@ -98,7 +98,7 @@ Partial Class frmInput
 		Me.txtComment.ReadOnly = False
 		Me.txtComment.MaxLength = 0
 		Me.txtComment.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.txtComment.Multiline = False
+		Me.txtComment.Multiline = True
 		Me.txtComment.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.txtComment.ScrollBars = System.Windows.Forms.ScrollBars.None
 		Me.txtComment.TabStop = True

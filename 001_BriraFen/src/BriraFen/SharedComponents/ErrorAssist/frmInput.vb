@@ -35,6 +35,7 @@ Friend Class frmInput
 			' Typed comments reach the node only on Send or Dont Send.
 			.ErrorMessage = m_xmlErrorMessage
 			.ShowDialog()
+			.Dispose()
 		End With
 	End Sub
 	Private Sub cmdSend_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSend.Click

@@ -92,7 +92,7 @@ Public Class cFTP
     End Sub
 
     Protected Sub Dispose()
-        If m_bConnected = False Then Close()
+        If m_bConnected = True Then Close()
     End Sub
 
 #End Region
@@ -251,8 +251,8 @@ Public Class cFTP
     ''' <summary>
     ''' Returns 0 when not connected. The port is the last two numbers of the 227 reply, p1*256+p2.
     ''' For example, "(10,0,0,5,19,137)" gives 19*256+137 = 5001. The host numbers in the reply are
-    ''' ignored; the data connection goes to the control connection's address. Exceptions are shown
-    ''' in a message box and do not raise ErrorOccured.
+    ''' ignored; the data connection goes to the control connection's address. Exceptions raise
+    ''' ErrorOccured.
     ''' </summary>
     Public Function cmdPasv2Port() As Integer
         If m_bConnected = False Then Exit Function
@@ -286,7 +286,7 @@ Public Class cFTP
             mTCPData.ReceiveBufferSize = 16384
             mDataStream = mTCPData.GetStream
         Catch ex As Exception
-            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "BibI")
+            RaiseEvent ErrorOccured(EC.FTPCommandFailed, ex.ToString)
         End Try
     End Function
 
@@ -339,6 +339,8 @@ Public Class cFTP
             If fsSourceStream IsNot Nothing Then fsSourceStream.Flush()
             mStream.Close()
             If fsSourceStream IsNot Nothing Then fsSourceStream.Close()
+            ' Closed on failure too, or the server never ends the transfer and the 226 wait blocks.
+            mTCPData.Close()
         End Try
     End Function
 
@@ -386,6 +388,8 @@ Public Class cFTP
             If fsSourceStream IsNot Nothing Then fsSourceStream.Flush()
             mStream.Close()
             If fsSourceStream IsNot Nothing Then fsSourceStream.Close()
+            ' Closed on failure too, or the server never ends the transfer and the 226 wait blocks.
+            mTCPData.Close()
         End Try
     End Function
 
@@ -412,14 +416,14 @@ Public Class cFTP
     ''' Steps run in this order: binary type so bytes are not altered, PASV to open the data
     ''' connection, STOR, send the data, then read the completion reply. The result is set to
     ''' Nothing in Finally, so the caller always gets Nothing and learns the outcome only from
-    ''' ErrorOccured. sFile is deleted whenever the Try block was entered, even after a failure. It
-    ''' is not deleted when not connected.
+    ''' ErrorOccured. sFile is deleted only after the server confirmed the whole file with 226.
     ''' </summary>
     Public Function FtpPutFile(ByVal sFile As String, ByVal sDest As String, ByVal nSize As Long) As MemoryStream
 
         Dim DBL_PortNum As Integer
 
         Dim microStream As New MemoryStream
+        Dim blnStored As Boolean
 
         If m_bConnected = False Then Exit Function
 
@@ -428,12 +432,15 @@ Public Class cFTP
             sResp = FtpCommand("TYPE I")
             DBL_PortNum = cmdPasv2Port()
             sResp = FtpCommand("STOR " & sDest)
-            Dim cb1, cb2 As Int16
-            ' These positions are Int16. Once the log passes 32767 characters, CShort throws and
-            ' the file is never sent. Reading FTPResponse clears the log and avoids this.
-            cb2 = CShort(mFTPResponse.LastIndexOf(")", mFTPResponse.Length - 1))
-            cb1 = CShort(mFTPResponse.LastIndexOf("(", cb2))
-            cb2 = CShort(mFTPResponse.IndexOf(" ", cb1))
+            ' Only a 1xx reply opens the transfer; a refused STOR gets no 226 to wait for.
+            If sResp.Substring(0, 1) <> "1" Then
+                RaiseEvent ErrorOccured(EC.FTPPutFileFailed, "Server refused the file: " & sResp)
+                Exit Function
+            End If
+            Dim cb1, cb2 As Integer
+            cb2 = mFTPResponse.LastIndexOf(")", mFTPResponse.Length - 1)
+            cb1 = mFTPResponse.LastIndexOf("(", cb2)
+            cb2 = mFTPResponse.IndexOf(" ", cb1)
             sResp = mFTPResponse.Substring(cb1 + 1, cb2 - cb1 - 1)
             microStream = OtherPortPut(DBL_PortNum, sFile, nSize)
             FtpPutFile = microStream
@@ -442,6 +449,8 @@ Public Class cFTP
             ' DownUpLoadFailure.
             If sResp.Substring(0, 4) <> "226 " Then
                 RaiseEvent ErrorOccured(EC.DownUpLoadFailure, "Transfer failure!")
+            ElseIf microStream IsNot Nothing Then
+                blnStored = True
             End If
         Catch ex As Exception
             RaiseEvent ErrorOccured(EC.FTPPutFileFailed, ex.ToString)
@@ -456,7 +465,7 @@ Public Class cFTP
             End If
             FtpPutFile = Nothing
 
-            System.IO.File.Delete(sFile)
+            If blnStored Then System.IO.File.Delete(sFile)
 
         End Try
 

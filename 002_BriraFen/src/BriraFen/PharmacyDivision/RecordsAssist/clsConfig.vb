@@ -237,9 +237,8 @@ Friend Class clsConfig
         Dim sTemp() As String = m_sFileNames
         Dim i As Integer = 0
         Dim j As Integer
-        ' The list is rebuilt from the copy. If every entry matches, it stays Nothing rather than
-        ' becoming an empty array.
-        m_sFileNames = Nothing
+        ' The list is rebuilt from the copy. If every entry matches, it becomes an empty array.
+        m_sFileNames = New String() {}
         For j = 0 To sTemp.GetUpperBound(0)
             If sData <> sTemp(j) Then
                 ReDim Preserve m_sFileNames(i)

@@ -147,6 +147,9 @@ Friend Class frmMedRecords
 
         Catch ex As Exception
 
+            ' An error before the log is set up is shown and ends the program, whose licence is
+            ' then still unchecked.
+            If RSAppLog Is Nothing Then MsgBox(Err.Description) : End
             RSAppLog.LogError(Err.Description, Err.Number.ToString, Err.Source, Err.Erl, "frmMedRecords:Form_Load", "", True, False, True, True)
 
         End Try
@@ -260,9 +263,9 @@ ERROR_HANDLER:
     Public Sub mnuSelScan_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSelScan.Click
 
         Try
-            ' Any exception from SelectSource is discarded with no log entry or message.
             TwainPro.SelectSource()
         Catch ex As Exception
+            RSAppLog.LogError(Err.Description, Err.Number.ToString, Err.Source, Err.Erl, "frmMedRecords:mnuSelScan_Click", "", True, False, True, True)
         End Try
 
     End Sub
@@ -393,8 +396,7 @@ ERROR_HANDLER:
             lblZip.Text = "" & psdsSearch.Tables("Patients").Rows(lngRowID).Item("ZipCode")
             lblCity.Text = "" & psdsSearch.Tables("Patients").Rows(lngRowID).Item("City")
             lblAddress.Text = "" & psdsSearch.Tables("Patients").Rows(lngRowID).Item("Address")
-            ' Only this branch sets lngPatientID, the ID PostRecord posts against. The no-patient
-            ' branch leaves the previous value in place.
+            ' lngPatientID is the ID PostRecord posts against; the no-patient branch clears it.
             lngPatientID = psdsSearch.Tables("Patients").Rows(lngRowID).Item("UserID")
             Me.Text = "Records Assist | Patient # " & psdsSearch.Tables("Patients").Rows(lngRowID).Item("UserID")
 
@@ -407,6 +409,7 @@ ERROR_HANDLER:
             lblCity.Text = ""
             lblAddress.Text = ""
             Me.Text = "Records Assist | No Patient"
+            lngPatientID = 0
 
             'Disable post button until patient is selected
             ToolBar.Buttons(3).Enabled = False
@@ -434,7 +437,7 @@ ERROR_HANDLER:
     Private Sub ScanRecord()
 
         ' Cleared first because only TwainPro_PostScandotNet sets it during the session. If no
-        ' page is saved, loadImage below receives an empty path.
+        ' page is saved, nothing is loaded.
         strFilePath = ""
 
         'close record
@@ -473,7 +476,7 @@ ERROR_HANDLER:
             End Try
 
             'load image
-            loadImage(strFilePath)
+            If strFilePath <> "" Then loadImage(strFilePath)
 
             'Close selected twain profile
             Try
@@ -535,11 +538,10 @@ ERROR_HANDLER:
 
         With OpenFileDialog1
             .Filter = "Tiff files (*.tif)|*.tif|All files (*.*)|*.*"
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
             t = .FileName.ToString
         End With
 
-        ' The dialog result is not read; only an empty FileName skips the load.
         If t <> "" Then
             loadImage(t)
         End If
@@ -625,7 +627,7 @@ ERROR_HANDLER:
 
         On Error GoTo ERROR_HANDLER
 
-        TiffViewer1.closeFile()
+        If Not TiffViewer1.closeFile() Then Exit Function
         ' The field is replaced rather than cleared, so a Collection already handed to the viewer
         ' is left untouched.
         colImages = New Collection
@@ -911,7 +913,7 @@ ERROR_HANDLER:
     '---------------------------------------------------------------------------------------
     Private Sub mnuOpenFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpenFile.Click
 
-        loadImage(lstFolders.SelectedItems(0).SubItems(1).Text)
+        If lstFolders.SelectedItems.Count > 0 Then loadImage(lstFolders.SelectedItems(0).SubItems(1).Text)
 
     End Sub
 
@@ -1098,9 +1100,9 @@ nextStep:
         'with it's full path.
         If strFolder.Length > 0 Then
             For lngCount = 0 To strFolder.Length - 1
-                ' Substring test on the lowercased full path, so "Page1.TIF" and "page.tiff" both
+                ' Substring test on the lowercased extension, so "Page1.TIF" and "page.tiff" both
                 ' pass.
-                If strFolder(lngCount).ToLower.IndexOf("tif") > 0 Then
+                If Path.GetExtension(strFolder(lngCount)).ToLower.IndexOf("tif") > 0 Then
                     ' The item text is the file name, "page1.tif" for "C:\Scans\page1.tif", and the
                     ' full path goes in SubItems(1).
                     Dim fileItem As ListViewItem = lstFolders.Items.Add(Path.GetFileName(strFolder(lngCount)))

@@ -166,10 +166,8 @@ Friend Class frmOptions
     End Sub
 
     Private Sub cmdFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFolder.Click
-        FolderBrowserDialog1.ShowDialog()
-        ' The dialog result is not tested; after Cancel, SelectedPath keeps its previous value,
-        ' which is empty on first use.
-        txtDefaultFolder.Text = FolderBrowserDialog1.SelectedPath
+        ' Cancel keeps the folder already shown.
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then txtDefaultFolder.Text = FolderBrowserDialog1.SelectedPath
     End Sub
 End Class
 End Namespace

@@ -15,7 +15,8 @@ Namespace BriraFen.PharmacyDivision.RecordsAssist
 		End Sub
 
 		Private tblPatients As DataTable
-		Private m_lngRowID As Long
+		' -1 until a row is chosen, so closing the window without a button chooses no one.
+		Private m_lngRowID As Long = -1
 
 		Private Sub frmSearch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -32,7 +32,7 @@ Partial Public Class tiffViewer
             With SaveFileDialog1
                 .AddExtension = True
                 .Filter = "Tiff files (*.tif)|*.tif"
-                SaveFileDialog1.ShowDialog()
+                If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Return False
 
                 fileName = Me.SaveFileDialog1.FileName
 
@@ -50,7 +50,10 @@ Partial Public Class tiffViewer
 
                 Return True
             Catch ex As Exception
+                MsgBox("Save failed: " & ex.Message)
                 Return False
+            Finally
+                Me.Cursor = System.Windows.Forms.Cursors.Default
             End Try
 
         Else
@@ -118,6 +121,7 @@ Partial Public Class tiffViewer
                     objImage = colPosts(1).clone
                     objImage.Save(objPostStream, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Jpeg), encoderParams)
                 Catch ex As Exception
+                    MsgBox("Encoder Failed!")
                     Exit Function
                 End Try
             Case ".bmp"
@@ -125,6 +129,7 @@ Partial Public Class tiffViewer
                     objImage = colPosts(1).clone
                     objImage.Save(objPostStream, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Bmp), encoderParams)
                 Catch ex As Exception
+                    MsgBox("Encoder Failed!")
                     Exit Function
                 End Try
             Case ".png"
@@ -132,6 +137,7 @@ Partial Public Class tiffViewer
                     objImage = colPosts(1).clone
                     objImage.Save(objPostStream, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Png), encoderParams)
                 Catch ex As Exception
+                    MsgBox("Encoder Failed!")
                     Exit Function
                 End Try
             Case ".gif"
@@ -139,6 +145,7 @@ Partial Public Class tiffViewer
                     objImage = colPosts(1).clone
                     objImage.Save(objPostStream, GetCodecInfo(System.Drawing.Imaging.ImageFormat.Gif), encoderParams)
                 Catch ex As Exception
+                    MsgBox("Encoder Failed!")
                     Exit Function
                 End Try
             Case Else
@@ -150,7 +157,7 @@ Partial Public Class tiffViewer
         Dim objReader As New System.IO.BinaryReader(objPostStream)
 
         'Get the entire image into a single byte array.
-        bytFrame = objPostStream.GetBuffer
+        bytFrame = objPostStream.ToArray
 
         Dim blnSuccess As Boolean = False
 
@@ -303,6 +310,8 @@ Partial Public Class tiffViewer
 
         'Send the file
         oFTP.FtpPutFile(m_strFileName, sRemoteFile, nbytSize) 'Tell FTP to send the file to the server
+        'FtpPutFile deletes the file only once the server has it.
+        If System.IO.File.Exists(m_strFileName) Then Throw New Exception("Upload of " & sFileName & " failed.")
     End Sub
 
     Public Sub Disconnect()
@@ -422,15 +431,16 @@ Partial Public Class tiffViewer
         Return retVal
     End Function
 
-    Public Sub closeFile()
+    Public Function closeFile() As Boolean
+        'False when the close was cancelled or the save failed; the images stay loaded.
         If colPosts.Count > 0 Then
             If MsgBox("Images not posted, click ""Yes"" to cancel close.", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Exit Sub
+                Return False
             End If
         End If
         If m_blnLoaded = True Then
             If MsgBox("Save remaining images to file?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                saveImage()
+                If Not saveImage() Then Return False
             End If
 
             'Clear the collection and display.
@@ -442,7 +452,8 @@ Partial Public Class tiffViewer
             m_blnLoaded = False
             RaiseEvent imageLoaded(m_blnLoaded)
         End If
-    End Sub
+        Return True
+    End Function
 
     Private Sub clearImages()
         'Clear the image collection and loaded images from the screen.
@@ -474,7 +485,7 @@ Partial Public Class tiffViewer
     Private Sub thumb_DoubleClick(ByVal sender As System.Object, ByVal ev As System.EventArgs)
         'Remove thumbnail from images and add to posts.  
         'This allows different sets of image frames to posted to different records.
-        colPosts.Add(sender.image.clone, "Frame" & CStr(colPosts.Count))
+        colPosts.Add(sender.image.clone)
         colImages.Remove(sender.Tag)
         fillThumbnails()
         fillList()
