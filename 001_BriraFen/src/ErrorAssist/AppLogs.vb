@@ -224,8 +224,6 @@ Public Class AppLogs
 
 	Public Sub OpenErrorLog()
 		Dim cmdText As String
-		Dim strLogPath As String = Me.m_strAppPath
-		Dim strAppName As String = Me.m_strAppProductName
 		Try
 			' The error log New writes. For example, "C:\Rx" and "Rx Manager" give
 			' "C:\Rx\Rx_Manager_ErrorLog.xml". The quotes keep a path with spaces as one argument.
@@ -239,8 +237,6 @@ Public Class AppLogs
 	End Sub
 	Public Sub OpenAppLog()
 		Dim cmdText As String
-		Dim strLogPath As String = Me.m_strAppPath
-		Dim strAppName As String = Me.m_strAppProductName
 		Try
 			' The application log WriteLog saves, "C:\Rx\Rx_Manager_Log.xml".
 			cmdText = "notepad.exe """ & Me.m_strAppFile & """"
