@@ -5,5 +5,5 @@ set -e
 cd "$(dirname "$0")"
 dotnet build RecordsAssist.slnx -nologo -v quiet -clp:ErrorsOnly
 export PATH="$PWD/stubs/notepad/bin/Debug/net48:$PATH" MONO_IOMAP=all MONO_MANAGED_WATCHER=1
-cd 002_BriraFen/src/bin/Debug/net48
+cd RecordsAssist/bin/Debug/net48
 if [ -n "$DISPLAY" ]; then exec mono RecordsAssist.exe; else exec xvfb-run -a mono RecordsAssist.exe; fi
