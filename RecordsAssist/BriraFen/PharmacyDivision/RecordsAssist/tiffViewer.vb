@@ -100,7 +100,7 @@ Partial Public Class tiffViewer
         '------------------------------------------------------------------------------------------------------
 
         'Get web server interface.
-        Dim obj As New wsRecordsAssist.RecordsAssist
+        Dim webRecords As New wsRecordsAssist.RecordsAssist
 
         'Determine file extension
         Dim strFileExt As String
@@ -153,9 +153,6 @@ Partial Public Class tiffViewer
         End Select
 
 
-        'Get the encoded image in a binary reader.
-        Dim objReader As New System.IO.BinaryReader(objPostStream)
-
         'Get the entire image into a single byte array.
         bytFrame = objPostStream.ToArray
 
@@ -166,7 +163,7 @@ Partial Public Class tiffViewer
             Me.RichTextBoxFTPDisplay.Clear()
 
             'Get file ID from web server.
-            Dim fileid As Integer = obj.GetLastImageFileID + 1
+            Dim fileid As Integer = webRecords.GetLastImageFileID + 1
 
             Dim strFileID As String = fileid.ToString
             Do While strFileID.Length < 9
@@ -184,7 +181,7 @@ Partial Public Class tiffViewer
                 'Disconnect.
                 Disconnect()
                 'Add imageID to Database.
-                blnSuccess = obj.SaveRecord(colPosts.Count, cboPostName.Text, PatientID, strFileID)
+                blnSuccess = webRecords.SaveRecord(colPosts.Count, cboPostName.Text, PatientID, strFileID)
             Catch FTPerror As Exception
                 Me.RichTextBoxFTPDisplay.AppendText(FTPerror.Message & Chr(13) & Chr(10))
                 Exit Function
@@ -194,7 +191,7 @@ Partial Public Class tiffViewer
 
         Else
             Me.RichTextBoxFTPDisplay.Visible = False
-            blnSuccess = obj.storeRecord(colPosts.Count, cboPostName.Text, PatientID, bytFrame)
+            blnSuccess = webRecords.storeRecord(colPosts.Count, cboPostName.Text, PatientID, bytFrame)
         End If
 
         'Clear posts collection inside this function.
@@ -333,11 +330,11 @@ Partial Public Class tiffViewer
 
         Me.RichTextBoxFTPDisplay.AppendText("TOSERVER:   " & sCallMsg)
 
-        Dim thread As System.Windows.Forms.Control
-        thread = Me.ActiveControl
+        Dim ctlActive As System.Windows.Forms.Control
+        ctlActive = Me.ActiveControl
         Me.RichTextBoxFTPDisplay.Focus()
         Me.RichTextBoxFTPDisplay.ScrollToCaret()
-        If thread IsNot Nothing Then thread.Focus()
+        If ctlActive IsNot Nothing Then ctlActive.Focus()
     End Sub
 
     Private Sub oFTP_ServerReplied(ByVal ServerReply As String) Handles oFTP.ServerReplied
@@ -346,11 +343,11 @@ Partial Public Class tiffViewer
         '        is showing on RichTextBoxFTPdisplay
         Me.RichTextBoxFTPDisplay.AppendText("FROMSERVER: " & ServerReply)
 
-        Dim thread As System.Windows.Forms.Control
-        thread = Me.ActiveControl
+        Dim ctlActive As System.Windows.Forms.Control
+        ctlActive = Me.ActiveControl
         Me.RichTextBoxFTPDisplay.Focus()
         Me.RichTextBoxFTPDisplay.ScrollToCaret()
-        If thread IsNot Nothing Then thread.Focus()
+        If ctlActive IsNot Nothing Then ctlActive.Focus()
     End Sub
 
     Private Sub oFTP_ErrorOccurred(ByVal nErrorCode As Integer, ByVal sErrMessage As String) Handles oFTP.ErrorOccured
@@ -358,11 +355,11 @@ Partial Public Class tiffViewer
         '    RichTextBoxFTPdisplay is showing the error code and error message
         Me.RichTextBoxFTPDisplay.AppendText("FROMERROR: Error#" & nErrorCode.ToString & " - " & sErrMessage & Chr(13) & Chr(10))
 
-        Dim thread As System.Windows.Forms.Control
-        thread = Me.ActiveControl
+        Dim ctlActive As System.Windows.Forms.Control
+        ctlActive = Me.ActiveControl
         Me.RichTextBoxFTPDisplay.Focus()
         Me.RichTextBoxFTPDisplay.ScrollToCaret()
-        If thread IsNot Nothing Then thread.Focus()
+        If ctlActive IsNot Nothing Then ctlActive.Focus()
     End Sub
 
     Private Sub oFTP_Transferring(ByVal nTransferred As Integer, ByVal nTotalFile As Integer) Handles oFTP.Transferring
