@@ -62,7 +62,7 @@ Public Class cFTP
         ServerDeniedDirList = 34
         InvalidFileLength = 35
         DownUpLoadFailure = 36
-        UnknownError = &H270F
+        UnknownError = 9999
     End Enum
 
 #End Region
@@ -420,9 +420,9 @@ Public Class cFTP
     ''' </summary>
     Public Function FtpPutFile(ByVal sFile As String, ByVal sDest As String, ByVal nSize As Long) As MemoryStream
 
-        Dim DBL_PortNum As Integer
+        Dim nDataPort As Integer
 
-        Dim microStream As New MemoryStream
+        Dim putStream As New MemoryStream
         Dim blnStored As Boolean
 
         If m_bConnected = False Then Exit Function
@@ -430,7 +430,7 @@ Public Class cFTP
         Try
             Dim sResp As String
             sResp = FtpCommand("TYPE I")
-            DBL_PortNum = cmdPasv2Port()
+            nDataPort = cmdPasv2Port()
             sResp = FtpCommand("STOR " & sDest)
             ' Only a 1xx reply opens the transfer; a refused STOR gets no 226 to wait for.
             If sResp.Substring(0, 1) <> "1" Then
@@ -442,22 +442,22 @@ Public Class cFTP
             cb1 = mFTPResponse.LastIndexOf("(", cb2)
             cb2 = mFTPResponse.IndexOf(" ", cb1)
             sResp = mFTPResponse.Substring(cb1 + 1, cb2 - cb1 - 1)
-            microStream = OtherPortPut(DBL_PortNum, sFile, nSize)
-            FtpPutFile = microStream
+            putStream = OtherPortPut(nDataPort, sFile, nSize)
+            FtpPutFile = putStream
             sResp = GetResponse()
             ' Any reply other than "226 " after the data connection closes is reported as
             ' DownUpLoadFailure.
             If sResp.Substring(0, 4) <> "226 " Then
                 RaiseEvent ErrorOccured(EC.DownUpLoadFailure, "Transfer failure!")
-            ElseIf microStream IsNot Nothing Then
+            ElseIf putStream IsNot Nothing Then
                 blnStored = True
             End If
         Catch ex As Exception
             RaiseEvent ErrorOccured(EC.FTPPutFileFailed, ex.ToString)
         Finally
-            microStream.Flush()
-            microStream.Close()
-            microStream = Nothing
+            putStream.Flush()
+            putStream.Close()
+            putStream = Nothing
 
             If FtpPutFile IsNot Nothing Then
                 FtpPutFile.Flush()
