@@ -355,25 +355,25 @@ Friend Class clsConfig
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "Company", "")
         If sTemp <> "" Then
-            m_sCompany = CStr(sTemp)
+            m_sCompany = sTemp
         Else
             m_sCompany = "Northwind Systems"
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "DataTarget", "")
         If sTemp <> "" Then
-            m_sDataTarget = CStr(sTemp)
+            m_sDataTarget = sTemp
         Else
             m_sDataTarget = "http://www.sitename.com/Services/RecordsAssist.asmx"
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "DefaultFolder", "")
         If sTemp <> "" Then
-            m_sDefaultFolder = CStr(sTemp)
+            m_sDefaultFolder = sTemp
         Else
             m_sDefaultFolder = Application.StartupPath & "\Temp\"
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "Email", "")
         If sTemp <> "" Then
-            m_sEmail = CStr(sTemp)
+            m_sEmail = sTemp
         Else
             m_sEmail = "support@vendor.example"
         End If
@@ -403,7 +403,7 @@ Friend Class clsConfig
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "FTPHostName", "")
         If sTemp <> "" Then
-            m_sFTPHostName = CStr(sTemp)
+            m_sFTPHostName = sTemp
         Else
             m_sFTPHostName = ""
         End If
@@ -417,13 +417,13 @@ Friend Class clsConfig
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "FTPUserName", "")
         If sTemp <> "" Then
-            m_sFTPUserName = CStr(sTemp)
+            m_sFTPUserName = sTemp
         Else
             m_sFTPUserName = ""
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "License", "")
         If sTemp <> "" Then
-            m_sLicense = CStr(sTemp)
+            m_sLicense = sTemp
         Else
             m_sLicense = ""
         End If
@@ -435,20 +435,20 @@ Friend Class clsConfig
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "Phone", "")
         If sTemp <> "" Then
-            m_sPhone = CStr(sTemp)
+            m_sPhone = sTemp
         Else
             m_sPhone = "(555) 010-0100"
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "Version", "")
         If sTemp <> "" Then
-            m_sVersion = CStr(sTemp)
+            m_sVersion = sTemp
         Else
             ' With no stored version, the running assembly's version is used instead.
             m_sVersion = Application.ProductVersion
         End If
         sTemp = GetSetting("RecordsAssist", "Settings", "WebsiteImageFolder", "")
         If sTemp <> "" Then
-            m_sWebsiteImageFolder = CStr(sTemp)
+            m_sWebsiteImageFolder = sTemp
         Else
             m_sWebsiteImageFolder = "http://www.sitename.com/Secure/PatientRecords/"
         End If
