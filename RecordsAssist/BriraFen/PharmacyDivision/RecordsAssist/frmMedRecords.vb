@@ -158,20 +158,14 @@ Friend Class frmMedRecords
 
     Private Sub frmMedRecords_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
-        ' Held as Short: True converts to -1, and any nonzero value converts back to True on
-        ' assignment.
-        Dim Cancel As Short = eventArgs.Cancel
-
         'Free up image and close patient
         TiffViewer1.Disconnect()
 
         ' CloseRecord returns True only when closeFile completes. On an error it logs and returns
         ' the default False, which keeps the form open.
         If Not CloseRecord() Then
-            Cancel = True
+            eventArgs.Cancel = True
         End If
-
-        eventArgs.Cancel = Cancel
 
     End Sub
 
@@ -533,17 +527,17 @@ ERROR_HANDLER:
     ' Purpose   : Lets the user pick a tiff file and loads it
     '---------------------------------------------------------------------------------------
     Private Sub openFile()
-        Dim t As String
-        t = ""
+        Dim strFile As String
+        strFile = ""
 
         With OpenFileDialog1
             .Filter = "Tiff files (*.tif)|*.tif|All files (*.*)|*.*"
             If .ShowDialog() <> DialogResult.OK Then Exit Sub
-            t = .FileName.ToString
+            strFile = .FileName
         End With
 
-        If t <> "" Then
-            loadImage(t)
+        If strFile <> "" Then
+            loadImage(strFile)
         End If
 
     End Sub
@@ -1087,26 +1081,26 @@ nextStep:
     Private Sub populateFiles()
 
         'Declarations
-        Dim strFolder() As String
+        Dim strFiles() As String
         Dim lngCount As Integer
 
         'Get the path of a document in the directory
-        strFolder = Directory.GetFiles(FileSystemWatcher1.Path)
+        strFiles = Directory.GetFiles(FileSystemWatcher1.Path)
 
         'Clear out the list view
         lstFolders.Items.Clear()
 
         'If a document was found, then put it in the list view
         'with it's full path.
-        If strFolder.Length > 0 Then
-            For lngCount = 0 To strFolder.Length - 1
+        If strFiles.Length > 0 Then
+            For lngCount = 0 To strFiles.Length - 1
                 ' Substring test on the lowercased extension, so "Page1.TIF" and "page.tiff" both
                 ' pass.
-                If Path.GetExtension(strFolder(lngCount)).ToLower.IndexOf("tif") > 0 Then
+                If Path.GetExtension(strFiles(lngCount)).ToLower.IndexOf("tif") > 0 Then
                     ' The item text is the file name, "page1.tif" for "C:\Scans\page1.tif", and the
                     ' full path goes in SubItems(1).
-                    Dim fileItem As ListViewItem = lstFolders.Items.Add(Path.GetFileName(strFolder(lngCount)))
-                    fileItem.SubItems.Add(strFolder(lngCount))
+                    Dim fileItem As ListViewItem = lstFolders.Items.Add(Path.GetFileName(strFiles(lngCount)))
+                    fileItem.SubItems.Add(strFiles(lngCount))
                 End If
             Next
         End If
