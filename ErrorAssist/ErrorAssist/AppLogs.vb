@@ -47,7 +47,7 @@ Public Class AppLogs
 		' A missing file is created with an empty ErrorLogs root and saved at once. An existing
 		' file is loaded outside the Try, so a malformed file throws out of New.
 		If System.IO.File.Exists(m_strErrorFile) = False Then
-			xmlErrorLog = createErroLog(Me.m_strErrorFile)
+			xmlErrorLog = createErrorLog(Me.m_strErrorFile)
 			xmlErrorLog.Save(Me.m_strErrorFile)
 		Else
 			xmlErrorLog = New XmlDataDocument
@@ -93,7 +93,7 @@ Public Class AppLogs
 	''' This builds only the in-memory document with one ErrorLogs root, and the caller saves it. If
 	''' creation throws, the function returns Nothing.
 	''' </summary>
-	Private Function createErroLog(ByVal fileName As String) As XmlDataDocument
+	Private Function createErrorLog(ByVal fileName As String) As XmlDataDocument
 		Dim xmlFile As New System.Xml.XmlDataDocument
 		Dim xmlNode As System.Xml.XmlNode
 		Try

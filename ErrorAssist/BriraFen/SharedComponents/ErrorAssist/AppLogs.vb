@@ -49,7 +49,7 @@ Public Class AppLogs
         ' it exists from construction on. A file that is not well-formed XML makes Load throw
         ' here, outside the Try below, so the exception reaches the caller.
         If Not File.Exists(m_strErrorFile) Then
-            xmlErrorLog = createErroLog(m_strErrorFile)
+            xmlErrorLog = createErrorLog(m_strErrorFile)
             xmlErrorLog.Save(m_strErrorFile)
         Else
             xmlErrorLog = New XmlDataDocument
@@ -94,7 +94,7 @@ Public Class AppLogs
     ''' <summary>
     ''' Builds an empty document whose single root element is ErrorLogs.
     ''' </summary>
-    Private Function createErroLog(ByVal fileName As String) As XmlDataDocument
+    Private Function createErrorLog(ByVal fileName As String) As XmlDataDocument
         Dim xml As Xml.XmlDataDocument
         Dim root As XmlNode
         xml = New XmlDataDocument
