@@ -89,21 +89,8 @@ Public Class ErrorAssistTests
         Assert.Equal("Scan", events(1).Attributes("EventType").Value)
         Assert.Equal("2 pages", events(1).Attributes("Data").Value)
 
-        'A notepad.exe first on PATH that notes the file it is asked to open.
-        Dim opened As String = Path.Combine(Folder, "opened.txt")
-        File.WriteAllText(Path.Combine(Folder, "notepad.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" >> '" & opened & "'" & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(Folder, "notepad.exe")).WaitForExit()
-        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", Folder & ":" & searchPath)
-        Try
-            logs.OpenAppLog()
-            Assert.True(PumpUntil(Function() File.Exists(opened)))
-            logs.OpenErrorLog()
-            Assert.True(PumpUntil(Function() File.ReadAllLines(opened).Length = 2))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", searchPath)
-        End Try
-        Assert.Equal({Folder & "\RecordsAssist_Log.xml", Folder & "\RecordsAssist_ErrorLog.xml"}, File.ReadAllLines(opened))
+        Assert.Equal(Folder & "\RecordsAssist_Log.xml", OpenedInNotepad(AddressOf logs.OpenAppLog))
+        Assert.Equal(Folder & "\RecordsAssist_ErrorLog.xml", OpenedInNotepad(AddressOf logs.OpenErrorLog))
     End Sub
 
     <Fact>

@@ -88,6 +88,23 @@ Public MustInherit Class RecordsAssistTest
         Next
     End Sub
 
+    ''' <summary>Runs action with a notepad.exe first on PATH that notes the file it is asked to open; returns that file.</summary>
+    Protected Function OpenedInNotepad(ByVal action As Action) As String
+        Dim opened As String = Path.Combine(Folder, "opened.txt")
+        File.Delete(opened)
+        File.WriteAllText(Path.Combine(Folder, "notepad.exe"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & opened & ".part' && mv '" & opened & ".part' '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(Folder, "notepad.exe")).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Folder & ":" & searchPath)
+        Try
+            action()
+            Assert.True(PumpUntil(Function() File.Exists(opened)))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+        Return File.ReadAllText(opened).TrimEnd()
+    End Function
+
     ''' <summary>
     ''' Runs action while every modal dialog that opens is answered: each message box's text goes
     ''' to Seen and the button named by answer (its text) is clicked; other forms go to answer too.

@@ -14,6 +14,7 @@ Public Class StartTests
             Assert.Equal("Corner Pharmacy", frmMedRecords.Config.Company)
             Assert.Equal({"a.tif", "b.tif"}, form.lstFolders.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(n) n))
             Assert.True(File.Exists(Path.Combine(Folder, "RecordsAssist_ErrorLog.xml")))
+            Assert.Equal(Folder & "\RecordsAssist_ErrorLog.xml", OpenedInNotepad(AddressOf form.mnuShow.PerformClick))
         End Using
     End Sub
 

@@ -272,10 +272,9 @@ ERROR_HANDLER:
 
         On Error GoTo ERROR_HANDLER
 
-        Dim strfilename As String = Application.StartupPath & "\RecordsAssist.Log"
-        ' The quotes keep a path with spaces as one argument, for example notepad.exe "C:\Program
-        ' Files\App\RecordsAssist.Log".
-        Shell("notepad.exe """ & strfilename & """", AppWinStyle.MinimizedFocus)
+        ' The error log that RSAppLog writes beside the program, for example notepad.exe
+        ' "C:\Program Files\App\RecordsAssist_ErrorLog.xml".
+        RSAppLog.OpenErrorLog()
         On Error GoTo 0
         Exit Sub
 
