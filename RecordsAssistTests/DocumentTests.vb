@@ -4,6 +4,7 @@ Public Class DocumentTests
     Inherits RecordsAssistTest
 
     Private Shared Function Open(ByVal form As frmMedRecords, ByVal name As String) As tiffViewer
+        form.lstFolders.SelectedItems.Clear()
         form.lstFolders.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = name).Selected = True
         CallPrivate(form, "lstFolders_DoubleClick", form.lstFolders, EventArgs.Empty)
         Return form.TiffViewer1
@@ -81,6 +82,7 @@ Public Class DocumentTests
     <Fact>
     Public Sub CloseWarnsOfUnpostedPagesAndSavesTheRestToOneFile()
         MakeDocument("record.tif", 3)
+        MakePage("single.tif", 70, Color.White)
         Dim saved As String = Path.Combine(Folder, "rest.tif")
         Using form As frmMedRecords = StartMainWindow()
             Dim viewer As tiffViewer = Open(form, "record.tif")
@@ -111,6 +113,13 @@ Public Class DocumentTests
             End Using
             Assert.Empty(viewer.pnlThumbnails.Controls)
             Assert.Equal("Image Not Loaded", form.StatusBar.Panels(1).Text)
+
+            'With every page in the post list, a close answered No leaves none of them for the next file.
+            Open(form, "record.tif")
+            MovePagesToPostList(viewer, 3)
+            Answering(Function(dialog, text) "No", Sub() Open(form, "single.tif"))
+            Assert.Empty(viewer.lstPosts.Items)
+            Assert.Equal(70, DirectCast(viewer.pnlThumbnails.Controls(0), PictureBox).Image.Width)
         End Using
     End Sub
 End Class

@@ -448,6 +448,8 @@ Partial Public Class tiffViewer
 
             m_blnLoaded = False
             RaiseEvent imageLoaded(m_blnLoaded)
+        Else
+            clearPosts()
         End If
         Return True
     End Function
